@@ -29,11 +29,11 @@ Partial Class FormConfigura
         Me.RadioButton6 = New System.Windows.Forms.RadioButton()
         Me.RadioButton5 = New System.Windows.Forms.RadioButton()
         Me.TabPage3 = New System.Windows.Forms.TabPage()
-        Me.CtrlImpostaRinforzo1 = New LibIvana.ctrlImpostaRinforzo()
+        Me.CtrlImpostaRinforzo1 = New LibBririvex.ctrlImpostaRinforzo()
         Me.TabPage6 = New System.Windows.Forms.TabPage()
         Me.CtrlImpostazioni1 = New libSvMsp.ctrlImpostazioni()
-        Me.CtrlImpostaScansione1 = New LibIvana.ctrlImpostaScansione()
-        Me.CtrlImpostaScansione2 = New LibIvana.ctrlImpostaScansione()
+        Me.CtrlImpostaScansione1 = New LibBririvex.ctrlImpostaScansione()
+        Me.CtrlImpostaScansione2 = New LibBririvex.ctrlImpostaScansione()
         Me.MainMenu1.SuspendLayout()
         CType(Me.WinFormResizer1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabControl1.SuspendLayout()
@@ -203,7 +203,7 @@ Partial Class FormConfigura
         Me.CtrlImpostaScansione1.Name = "CtrlImpostaScansione1"
         Me.CtrlImpostaScansione1.Size = New System.Drawing.Size(533, 369)
         Me.CtrlImpostaScansione1.TabIndex = 0
-        Me.CtrlImpostaScansione1.TipoInput = LibIvana.ctrlImpostaScansione.EnumTipoInput.Mouse
+        Me.CtrlImpostaScansione1.TipoInput = LibBririvex.ctrlImpostaScansione.EnumTipoInput.Mouse
         Me.CtrlImpostaScansione1.UtilizzaClic = False
         Me.CtrlImpostaScansione1.UtilizzaCursorePersonalizzato = True
         Me.CtrlImpostaScansione1.VisualizzaControlloPerClic = False
@@ -216,7 +216,7 @@ Partial Class FormConfigura
         Me.CtrlImpostaScansione2.Name = "CtrlImpostaScansione2"
         Me.CtrlImpostaScansione2.Size = New System.Drawing.Size(533, 369)
         Me.CtrlImpostaScansione2.TabIndex = 0
-        Me.CtrlImpostaScansione2.TipoInput = LibIvana.ctrlImpostaScansione.EnumTipoInput.Mouse
+        Me.CtrlImpostaScansione2.TipoInput = LibBririvex.ctrlImpostaScansione.EnumTipoInput.Mouse
         Me.CtrlImpostaScansione2.UtilizzaClic = False
         Me.CtrlImpostaScansione2.UtilizzaCursorePersonalizzato = True
         Me.CtrlImpostaScansione2.VisualizzaControlloPerClic = False
@@ -265,8 +265,8 @@ Partial Class FormConfigura
     Friend WithEvents RadioButton7 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton6 As System.Windows.Forms.RadioButton
     Friend WithEvents RadioButton5 As System.Windows.Forms.RadioButton
-    Friend WithEvents CtrlImpostaRinforzo1 As LibIvana.ctrlImpostaRinforzo
+    Friend WithEvents CtrlImpostaRinforzo1 As LibBririvex.ctrlImpostaRinforzo
     Friend WithEvents CtrlImpostazioni1 As libSvMsp.ctrlImpostazioni
-    Friend WithEvents CtrlImpostaScansione1 As LibIvana.ctrlImpostaScansione
-    Friend WithEvents CtrlImpostaScansione2 As LibIvana.ctrlImpostaScansione
+    Friend WithEvents CtrlImpostaScansione1 As LibBririvex.ctrlImpostaScansione
+    Friend WithEvents CtrlImpostaScansione2 As LibBririvex.ctrlImpostaScansione
 End Class

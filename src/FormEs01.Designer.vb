@@ -24,7 +24,7 @@ Partial Class FormEs01
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormEs01))
-        Me.WinFormResizer1 = New NorronorSystem.Windows.Forms.WinFormResizer(Me.components)
+        Me.WinFormResizer1 = New FengariSystem.Windows.Forms.WinFormResizer(Me.components)
         Me.MainMenu1 = New System.Windows.Forms.MenuStrip
         Me.mnuAzzera = New System.Windows.Forms.ToolStripMenuItem
         Me.EserciziCompletatiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -296,7 +296,7 @@ Partial Class FormEs01
 
     End Sub
 
-    Friend WithEvents WinFormResizer1 As NorronorSystem.Windows.Forms.WinFormResizer
+    Friend WithEvents WinFormResizer1 As FengariSystem.Windows.Forms.WinFormResizer
     Public WithEvents MainMenu1 As System.Windows.Forms.MenuStrip
     Public WithEvents mnuAzzera As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EserciziCompletatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -35,7 +35,7 @@ Partial Class FormEs02
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.AxShockwaveFlash1 = New AxShockwaveFlashObjects.AxShockwaveFlash()
         Me.ButtonParla = New System.Windows.Forms.Button()
-        Me.CtrlEsattiErratiVerticale1 = New LibIvana.ctrlEsattiErratiVerticale()
+        Me.CtrlEsattiErratiVerticale1 = New LibBririvex.ctrlEsattiErratiVerticale()
         Me.LabelConsegna = New System.Windows.Forms.Label()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.PictureBox2 = New System.Windows.Forms.PictureBox()
@@ -306,7 +306,7 @@ Partial Class FormEs02
     Friend WithEvents AxShockwaveFlash1 As AxShockwaveFlashObjects.AxShockwaveFlash
     Friend WithEvents SalvaPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Public WithEvents ButtonParla As System.Windows.Forms.Button
-    Friend WithEvents CtrlEsattiErratiVerticale1 As LibIvana.ctrlEsattiErratiVerticale
+    Friend WithEvents CtrlEsattiErratiVerticale1 As LibBririvex.ctrlEsattiErratiVerticale
     Friend WithEvents LabelConsegna As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

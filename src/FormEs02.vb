@@ -1,5 +1,5 @@
-Imports LibIvana
-Imports LibIvana.clsColoriForm
+Imports LibBririvex
+Imports LibBririvex.clsColoriForm
 Imports LibreriaMatematica.ConvertiDaCifreInLettere
 
 Public Class FormEs02
