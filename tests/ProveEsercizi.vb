@@ -109,7 +109,6 @@ Public Class ProveEsercizi
                    Assert.False(Conferma.Enabled)
                    Assert.All(Caselle, Sub(Casella) Assert.True(Casella.ReadOnly))
 
-                   Dim Precedente As Integer() = N
                    Avanti.PerformClick()
                    Assert.False(Avanti.Enabled)
                    Assert.All(Caselle, Sub(Casella) Assert.Equal("", Casella.Text))
