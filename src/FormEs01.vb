@@ -267,8 +267,10 @@ Public Class FormEs01
         ' Tempo counts Timer1 ticks of 1000 ms and is written as minutes, then a double quote,
         ' then seconds, then an apostrophe. For example, 135 becomes 2"15'.
         ArchivioPerStampa(QuantiEserciziCompletati, 5) = (Tempo \ 60).ToString + """" + (Tempo Mod 60).ToString + "'"
-        ' The row is filled before the index advances. The array has rows 0 to 100.
+        ' The row is filled before the index advances. The array starts with rows 0 to 100 and
+        ' doubles when the next exercise's row is past them.
         QuantiEserciziCompletati = QuantiEserciziCompletati + 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
     End Sub
 
     Public Sub RispostaErrata()

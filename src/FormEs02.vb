@@ -279,6 +279,7 @@ Public Class FormEs02
 
         'Incremento di 1 gli esercizi completati
         QuantiEserciziCompletati = QuantiEserciziCompletati + 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
 
 
     End Sub

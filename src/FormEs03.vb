@@ -467,6 +467,7 @@ Public Class FormEs03
         ArchivioPerStampa(QuantiEserciziCompletati, 5) = Tempo \ 60 & """" & Tempo Mod 60 & "'"
 
         QuantiEserciziCompletati += 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
     End Sub
 
 

@@ -327,6 +327,7 @@ Public Class FormEs04
 
         ' Must come after the writes above: from here on, errors go to the next row.
         QuantiEserciziCompletati += 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
 
     End Sub
 

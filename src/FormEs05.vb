@@ -5,7 +5,8 @@ Imports LibreriaMatematica
 ''' One exercise form. A Flash number line holds three draggable rabbit clips named betta, gino and
 ''' osvaldo, shown alongside a clue, three answer boxes and a right/wrong counter. Row n of
 ''' ArchivioPerStampa holds exercise n for export: column 0 the clue and answers, 1 the dragged
-''' mark, 2 the wrong drops, 3 the wrong numbers, 4 the time. Its bound of 100 gives rows 0 to 100.
+''' mark, 2 the wrong drops, 3 the wrong numbers, 4 the time. It starts with rows 0 to 100 and
+''' doubles when they are all filled.
 ''' </summary>
 Public Class FormEs05
 
@@ -764,6 +765,7 @@ Public Class FormEs05
         ' The index advances only after the row is written. Everything FSCommand and Conferma
         ' marked while this exercise was open is already in the same row.
         QuantiEserciziCompletati += 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
 
 
     End Sub

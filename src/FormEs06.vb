@@ -282,6 +282,7 @@ Public Class FormEs06
         ' The row index advances only on a correct answer. Drops and wrong answers before that all
         ' accumulate in the same row.
         QuantiEserciziCompletati += 1
+        If QuantiEserciziCompletati > ArchivioPerStampa.GetUpperBound(0) Then ArchivioPerStampa = AllargaArchivio(ArchivioPerStampa)
     End Sub
     ''' <summary>
     ''' Only the counter and sound change. The boxes stay editable for another try.

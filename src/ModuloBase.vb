@@ -24,6 +24,16 @@ Module ModuloBase
         Return New Font("Tahoma", Dimensione)
     End Function
 
+    ''' <summary>
+    ''' The archive of solved exercises with twice the rows, the filled ones kept: the columns stay
+    ''' the same, so copying it as one long run of cells keeps every row in its place.
+    ''' </summary>
+    Public Function AllargaArchivio(ByVal Archivio(,) As String) As String(,)
+        Dim Nuovo(Archivio.GetUpperBound(0) * 2 + 1, Archivio.GetUpperBound(1)) As String
+        Array.Copy(Archivio, Nuovo, Archivio.Length)
+        Return Nuovo
+    End Function
+
     Public Sub SuonoSi()
         If My.Settings.SuoniRinforzo Then Suona(My.Settings.SuoniRinforzoSi)
     End Sub

@@ -45,38 +45,49 @@ Public Class ProveEsercizi
             Function(T) T.Descendants().Where(Function(E) E.Name.LocalName = "table-cell").Select(Function(C) C.Value).ToArray()).ToList()
     End Function
 
+    ''' <summary>
+    ''' More problems are solved than the 101 rows the archive starts with, and the worksheet
+    ''' still lists every one.
+    ''' </summary>
     <Theory, MemberData(NameOf(Esercizi))>
     Public Sub OgniProblemaRispettaLaSuaRegola(ByVal Numero As Integer)
         Dim Esercizio As Form = ApriEsercizio(Numero)
-        Esegui(Sub()
-                   For Problema As Integer = 1 To 20
-                       Dim N() As Integer = Numeri(Esercizio)
-                       Dim Ordinati() As Integer = N.OrderBy(Function(X) X).ToArray()
-                       Dim Consegna As String = Controllo(Of Label)(Esercizio, "LabelConsegna").Text
-                       Assert.All(N, Sub(X) Assert.InRange(X, 0, 20))
-                       Assert.Contains(N, Function(X) Regex.IsMatch(Consegna, "\b(" & Parole(X) & "|" & X & ")\b"))
-                       Select Case Numero
-                           Case 1
-                               Assert.Equal(1, Ordinati(1) - Ordinati(0))
-                           Case 2
-                               Assert.Equal(2, Ordinati(1) - Ordinati(0))
-                           Case 4
-                               Assert.Equal({Ordinati(0) + 1, Ordinati(0) + 2}, Ordinati.Skip(1))
-                           Case 5
-                               ' The outer two are three apart and the clue excludes the free slot
-                               ' between them.
-                               Dim Escluso As Integer = CInt(Campo(Esercizio, "NumeroNo"))
-                               Assert.Equal(3, Ordinati(2) - Ordinati(0))
-                               Assert.Equal({Ordinati(0) + 1, Ordinati(0) + 2}, {Ordinati(1), Escluso}.OrderBy(Function(X) X))
-                               Assert.Contains("non è sul numero " & Parole(Escluso) & ".", Consegna)
-                           Case 6
-                               Assert.NotEqual(N(0), N(1))
-                               Assert.InRange(N(0) + N(1), 1, 20)
-                       End Select
-                       Risolvi(Esercizio)
-                       Controllo(Of Button)(Esercizio, "PulsanteAvanti").PerformClick()
-                   Next
-               End Sub)
+        Dim Cartella As String = Finto("soffice")
+        Try
+            Esegui(Sub()
+                       For Problema As Integer = 1 To 102
+                           Dim N() As Integer = Numeri(Esercizio)
+                           Dim Ordinati() As Integer = N.OrderBy(Function(X) X).ToArray()
+                           Dim Consegna As String = Controllo(Of Label)(Esercizio, "LabelConsegna").Text
+                           Assert.All(N, Sub(X) Assert.InRange(X, 0, 20))
+                           Assert.Contains(N, Function(X) Regex.IsMatch(Consegna, "\b(" & Parole(X) & "|" & X & ")\b"))
+                           Select Case Numero
+                               Case 1
+                                   Assert.Equal(1, Ordinati(1) - Ordinati(0))
+                               Case 2
+                                   Assert.Equal(2, Ordinati(1) - Ordinati(0))
+                               Case 4
+                                   Assert.Equal({Ordinati(0) + 1, Ordinati(0) + 2}, Ordinati.Skip(1))
+                               Case 5
+                                   ' The outer two are three apart and the clue excludes the free slot
+                                   ' between them.
+                                   Dim Escluso As Integer = CInt(Campo(Esercizio, "NumeroNo"))
+                                   Assert.Equal(3, Ordinati(2) - Ordinati(0))
+                                   Assert.Equal({Ordinati(0) + 1, Ordinati(0) + 2}, {Ordinati(1), Escluso}.OrderBy(Function(X) X))
+                                   Assert.Contains("non è sul numero " & Parole(Escluso) & ".", Consegna)
+                               Case 6
+                                   Assert.NotEqual(N(0), N(1))
+                                   Assert.InRange(N(0) + N(1), 1, 20)
+                           End Select
+                           Risolvi(Esercizio)
+                           Controllo(Of Button)(Esercizio, "PulsanteAvanti").PerformClick()
+                       Next
+                       Voce(Esercizio, "ApriFoglioOpenOfficeToolStripMenuItem").PerformClick()
+                   End Sub)
+            Assert.Equal(102, Tabelle(Foglio(Cartella)).Count)
+        Finally
+            Finto(Nothing)
+        End Try
     End Sub
 
     <Theory, MemberData(NameOf(Esercizi))>
