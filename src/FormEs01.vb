@@ -373,6 +373,9 @@ Public Class FormEs01
             Next
 
         Catch ex As Exception
+            MsgBox("Errore nella creazione del foglio: " & ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            If SePdf Then LibBririvex.clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
         ' The hidden PDF document is saved and closed here; the visible document is left open.

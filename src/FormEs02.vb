@@ -329,8 +329,8 @@ Public Class FormEs02
         End If
 
 
-        ' A failure while building the document stops the filling here, but the save and close
-        ' below still run for a PDF.
+        ' A failure while building the document stops the filling here: it is shown, and a PDF is
+        ' neither saved nor left open.
         Try
 
             ' The PDF path builds a hidden document that is saved and closed below. The other path
@@ -396,7 +396,9 @@ Public Class FormEs02
 
 
         Catch ex As Exception
-
+            MsgBox("Errore nella creazione del foglio: " & ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            If SePdf Then clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
         If SePdf Then

@@ -560,11 +560,12 @@ Public Class FormEs03
                 Next
 
             Catch Errore
-                'Non faccio niente
+                MsgBox("Errore nella creazione del foglio: " & Errore.Message, MsgBoxStyle.Critical, "Azione annullata")
+                If SePdf Then clsOO_Testo.ChiudiDocumento()
+                Exit Sub
             End Try
 
-            ' This runs after the Try block, so when a step above throws, the PDF is still saved
-            ' and closed with whatever had already been written.
+            ' Reached only when every step above succeeded; a failure is shown and ends the export.
             If SePdf Then
                 clsOO_Testo.SalvaPDF()
                 clsOO_Testo.ChiudiDocumento()

@@ -368,8 +368,8 @@ Public Class FormEs04
         End If
 
         Try
-            ' The document is created inside the Try. Saving and closing the PDF still happen
-            ' after the Catch, even if filling the document failed part way.
+            ' The document is created inside the Try. If filling it fails part way, the failure is
+            ' shown and the PDF is closed without being saved.
             If SePdf Then
                 LibBririvex.clsOO_Testo.CreaDocumentoNascosto()
             Else
@@ -426,7 +426,9 @@ Public Class FormEs04
 
 
         Catch ex As Exception
-
+            MsgBox("Errore nella creazione del foglio: " & ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            If SePdf Then LibBririvex.clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
         If SePdf Then

@@ -839,9 +839,9 @@ Public Class FormEs05
 
         Try
 
-            ' The PDF path builds a hidden document, then saves and closes it after the Try block,
-            ' whether or not filling it threw. The visible document from CreaNuovoDocumento is not
-            ' closed here.
+            ' The PDF path builds a hidden document, then saves and closes it after the Try block;
+            ' if filling it threw, it is closed unsaved. The visible document from
+            ' CreaNuovoDocumento is not closed here.
             If SePdf Then
                 LibBririvex.clsOO_Testo.CreaDocumentoNascosto()
             Else
@@ -901,7 +901,9 @@ Public Class FormEs05
 
 
         Catch ex As Exception
-
+            MsgBox("Errore nella creazione del foglio: " & ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            If SePdf Then LibBririvex.clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
 
         If SePdf Then

@@ -354,10 +354,11 @@ Public Class FormEs06
 
             Next
         Catch ex As Exception
-
+            MsgBox("Errore nella creazione del foglio: " & ex.Message, MsgBoxStyle.Critical, "Azione annullata")
+            If SePdf Then clsOO_Testo.ChiudiDocumento()
+            Exit Sub
         End Try
-        ' This runs even if an exception stopped the export partway, so a PDF is still saved and
-        ' closed with whatever was written.
+        ' Reached only when the export above succeeded; a failure is shown and ends it.
         If SePdf Then
             clsOO_Testo.SalvaPDF()
             clsOO_Testo.ChiudiDocumento()
