@@ -399,11 +399,12 @@ Public Class FormEs01
         Dim QualeNumero As Integer
 
         ' Any drop on a character marks column 1 of the current row. The row index is
-        ' QuantiEserciziCompletati, which only moves on after a correct answer, so every mark
-        ' lands on the exercise in progress.
+        ' QuantiEserciziCompletati, which moves on at a correct answer; from then until Avanti
+        ' Conferma is disabled and a drop only moves the rabbit, so every mark and error lands on
+        ' the exercise in progress.
         Select Case e.command
             Case "colpitobetta"
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 Campo = "betta"
                 QualeNumero = NumeroBetta
@@ -420,20 +421,20 @@ Public Class FormEs01
                             Call SistemaOggetto(QualeNumero, Campo)
                         Else
                             'sbagliato
-                            Call RispostaErrata()
+                            If PulsanteConferma.Enabled Then Call RispostaErrata()
                             AxShockwaveFlash1.TSetProperty(Campo, 0, 30)
                             AxShockwaveFlash1.TSetProperty(Campo, 1, 25)
                             ' A wrong drop adds one "X" per mistake. The slot starts as Nothing,
                             ' and VB concatenation treats Nothing as an empty string, so the first
                             ' mistake gives "X".
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
                         End If
 
                 End Select
 
             Case "colpitogino"
 
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 Campo = "gino"
                 QualeNumero = NumeroGino
@@ -448,10 +449,10 @@ Public Class FormEs01
                             Call SistemaOggetto(QualeNumero, Campo)
                         Else
                             'sbagliato
-                            Call RispostaErrata()
+                            If PulsanteConferma.Enabled Then Call RispostaErrata()
                             AxShockwaveFlash1.TSetProperty(Campo, 0, 200)
                             AxShockwaveFlash1.TSetProperty(Campo, 1, 25)
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
                         End If
 
                 End Select

@@ -427,8 +427,9 @@ Public Class FormEs02
             ' dropped off any number, or the number as text. Any other value matches no case and
             ' is ignored, so CInt below only sees "0" to "20".
             Case "colpitobetta"
-                ' Any drop, even "niente", marks the task as dragged.
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                ' Any drop, even "niente", marks the task as dragged. After a right answer, until
+                ' Avanti, Conferma is disabled and a drop only moves the rabbit.
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 Dim Oggetto As String = "betta"
                 Dim Numero As Integer = NumeroBetta
                 Select Case e.args
@@ -447,15 +448,15 @@ Public Class FormEs02
                         If Numero = CInt(e.args) Then
                             Me.SistemaOggetto(Numero, Oggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             Me.AxShockwaveFlash1.TSetProperty(Oggetto, 0, 30)
                             Me.AxShockwaveFlash1.TSetProperty(Oggetto, 1, 25)
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
                         End If
                 End Select
 
             Case "colpitogino"
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 Dim Oggetto As String = "gino"
                 Dim Numero As Integer = NumeroGino
 
@@ -470,10 +471,10 @@ Public Class FormEs02
                         If Numero = CInt(e.args) Then
                             Me.SistemaOggetto(Numero, Oggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             Me.AxShockwaveFlash1.TSetProperty(Oggetto, 0, 200)
                             Me.AxShockwaveFlash1.TSetProperty(Oggetto, 1, 25)
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
                         End If
                 End Select
 

@@ -592,8 +592,9 @@ Public Class FormEs03
         Select Case e.command
             Case "colpitobetta"
                 ' Any drop marks column 1, even one on no number, so this column records that a
-                ' drag was tried.
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                ' drag was tried. After a right answer, until Avanti, Conferma is disabled and a drop
+                ' only moves the rabbit.
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 Oggetto = "betta"
                 NumeroOggetto = NumeroBetta
                 Select Case e.args
@@ -608,17 +609,17 @@ Public Class FormEs03
                         If NumeroOggetto = CInt(e.args) Then
                             SistemaOggetto(NumeroOggetto, Oggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             'Riporto il personaggio al suo posto sulla sinistra
                             AxShockwaveFlash1.TSetProperty(Oggetto, 0, 30)
                             AxShockwaveFlash1.TSetProperty(Oggetto, 1, 25)
 
                             'Scrivo nel file del risultato
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
                         End If
                 End Select
             Case "colpitogino"
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 Oggetto = "gino"
                 NumeroOggetto = NumeroGino
                 Select Case e.args
@@ -631,13 +632,13 @@ Public Class FormEs03
                         If NumeroOggetto = CInt(e.args) Then
                             SistemaOggetto(NumeroOggetto, Oggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             'Riporto il personaggio al suo posto sulla sinistra
                             AxShockwaveFlash1.TSetProperty(Oggetto, 0, 200)
                             AxShockwaveFlash1.TSetProperty(Oggetto, 1, 25)
 
                             'Scrivo nel file del risultato
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
                         End If
                 End Select
         End Select

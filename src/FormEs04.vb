@@ -462,8 +462,9 @@ Public Class FormEs04
             Case "colpitobetta"
 
                 ' Any drag marks column 1 with "X", so the printed sheet shows that dragging was
-                ' used for this exercise.
-                Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                ' used for this exercise. After a right answer, until Avanti, Conferma is disabled
+                ' and a drop only moves the rabbit.
+                If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 mioOggetto = "betta"
                 numero = NumeroBetta
@@ -481,13 +482,13 @@ Public Class FormEs04
                         If numero = CInt(e.args) Then
                             SistemaOggetto(numero, mioOggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 0, 30)
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 1, 25)
 
                             ' Each wrong drop adds one "X", so the length of column 2 is the
                             ' number of dragging errors.
-                            Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
+                            If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
 
                         End If
 
@@ -495,7 +496,7 @@ Public Class FormEs04
 
             Case "colpitogino"
 
-                Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 mioOggetto = "gino"
                 numero = NumeroGino
@@ -511,11 +512,11 @@ Public Class FormEs04
                         If numero = CInt(e.args) Then
                             SistemaOggetto(numero, mioOggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 0, 200)
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 1, 25)
 
-                            Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
+                            If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
 
                         End If
 
@@ -523,7 +524,7 @@ Public Class FormEs04
 
             Case "colpitoosvaldo"
 
-                Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 mioOggetto = "osvaldo"
                 numero = NumeroOsvaldo
@@ -540,11 +541,11 @@ Public Class FormEs04
                         If numero = CInt(e.args) Then
                             SistemaOggetto(numero, mioOggetto)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 0, 370)
                             Me.AxShockwaveFlash1.TSetProperty(mioOggetto, 1, 25)
 
-                            Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
+                            If PulsanteConferma.Enabled Then Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) = Me.ArchivioPerStampa(Me.QuantiEserciziCompletati, 2) & "X"
 
                         End If
 

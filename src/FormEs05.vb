@@ -942,12 +942,13 @@ Public Class FormEs05
 
             ' Column 1 gets an X as soon as any drop of this rabbit is reported, whatever its
             ' outcome. Column 2 gets one more X for each drop on a wrong number. Both go to row
-            ' QuantiEserciziCompletati, the unfinished exercise.
+            ' QuantiEserciziCompletati, the unfinished exercise. After a right answer, until Avanti,
+            ' Conferma is disabled and a drop only moves the rabbit.
             Case "colpitobetta"
 
                 'Mette una x fra le note nella tabella dell'esercizio
                 ' TESTO-CONSEGNA-STAMPA
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 Dim NumeroControllo As Integer
                 Dim NomeOggetto As String
@@ -982,14 +983,14 @@ Public Class FormEs05
                             'ha sbagliato numero
 
                             'Segna errato
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
 
                             'Fa ritornare al posto iniziale
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 0, 30)
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 1, 25)
 
                             'inserisce la nota che ha finito non nella posizione giusta
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
 
                         End If
                 End Select
@@ -998,7 +999,7 @@ Public Class FormEs05
 
                 'Mette una x fra le note nella tabella dell'esercizio
                 'TESTO-CONSEGNA-STAMPA
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 Dim NomeOggetto As String
                 Dim Numero As Integer
@@ -1030,13 +1031,13 @@ Public Class FormEs05
 
                             'ha sbagliato numero
                             'Segna errato
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
 
                             'Fa ritornare al posto iniziale
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 0, 200)
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 1, 25)
 
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
 
                         End If
 
@@ -1046,7 +1047,7 @@ Public Class FormEs05
 
                 'Mette una x fra le note nella tabella dell'esercizio
                 'TESTO-CONSEGNA-STAMPA
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
 
                 Dim NomeOggetto As String
                 Dim Numero As Integer
@@ -1075,13 +1076,13 @@ Public Class FormEs05
                         Else
                             'ha sbagliato numero
                             'Segna errato
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
 
                             'Fa ritornare al posto iniziale
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 0, 370)
                             AxShockwaveFlash1.TSetProperty(NomeOggetto, 1, 25)
 
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) = ArchivioPerStampa(QuantiEserciziCompletati, 2) + "X"
 
                         End If
 

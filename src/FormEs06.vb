@@ -381,8 +381,9 @@ Public Class FormEs06
         Dim StrGino As String
         Select Case e.command
             Case "colpitobetta"
-                ' Marks that a drag happened at all, whatever the outcome.
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                ' Marks that a drag happened at all, whatever the outcome. After a right answer,
+                ' until Avanti, Conferma is disabled and a drop only moves the rabbit.
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 StrBetta = "betta"
                 ControlloBetta = NumeroBetta
                 Select Case e.args
@@ -398,18 +399,18 @@ Public Class FormEs06
                         If ControlloBetta = CInt(e.args) Then
                             SistemaOggetto(ControlloBetta, StrBetta)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             AxShockwaveFlash1.TSetProperty(StrBetta, 0, CStr(30))
                             AxShockwaveFlash1.TSetProperty(StrBetta, 1, CStr(25))
                             ' A wrong drop counts as an error on the counter and sends the rabbit
                             ' back to its start. A right drop only snaps it into place; the
                             ' exercise is scored only through PulsanteConferma.
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
 
                         End If
                 End Select
             Case "colpitogino"
-                ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
+                If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 1) = "X"
                 StrGino = "gino"
                 ControlloGino = NumeroGino
                 Select Case e.args
@@ -421,10 +422,10 @@ Public Class FormEs06
                         If ControlloGino = CInt(e.args) Then
                             SistemaOggetto(ControlloGino, StrGino)
                         Else
-                            RispostaErrata()
+                            If PulsanteConferma.Enabled Then RispostaErrata()
                             AxShockwaveFlash1.TSetProperty(StrGino, 0, CStr(200))
                             AxShockwaveFlash1.TSetProperty(StrGino, 1, CStr(25))
-                            ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
+                            If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
 
                         End If
                 End Select
