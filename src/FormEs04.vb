@@ -227,7 +227,7 @@ Public Class FormEs04
         NumeroGino = NumeroOsvaldo + 1
         NumeroBetta = NumeroOsvaldo + 2
 
-        Select Case MioRandom.Next(1)
+        Select Case MioRandom.Next(4)
             Case 0
                 LabelConsegna.Text = "Gino è tra Osvaldo e Betta che sono sui numeri " & StringaNumeroBetta() & " e " & StringaNumeroOsvaldo() & ". "
                 LabelConsegna.Text += "Betta è sul numeromaggiore. "
@@ -254,7 +254,7 @@ Public Class FormEs04
         NumeroBetta = NumeroOsvaldo + 1
         NumeroGino = NumeroOsvaldo + 2
 
-        Select Case MioRandom.Next(1)
+        Select Case MioRandom.Next(4)
             Case 0
                 LabelConsegna.Text = "Betta è tra Gino e Osvaldo che sono sui numeri " & StringaNumeroOsvaldo() & " e " & StringaNumeroGino() & ". "
                 LabelConsegna.Text += "Osvaldo è sul numero minore. "

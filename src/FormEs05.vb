@@ -618,7 +618,7 @@ Public Class FormEs05
         NumeroBetta = MioNum + 2
         NumeroGino = MioNum + 3
         Dim variante As Integer
-        variante = MioRandom.Next(1)
+        variante = MioRandom.Next(4)
 
 
         'Costruisce la consegna dell'esercizio in base al numeri estratto per la variabile
@@ -661,7 +661,7 @@ Public Class FormEs05
         NumeroNo = MioNum + 2
         NumeroGino = MioNum + 3
         Dim variante As Integer
-        variante = MioRandom.Next(1)
+        variante = MioRandom.Next(4)
 
         'Costruisce la consegna dell'esercizio in base al numeri estratto per la variabile
         'TESTO-CONSEGNA-STAMPA
