@@ -34,7 +34,8 @@ Public Class ProveEsercizi
     ''' </summary>
     Public Shared Function Foglio(ByVal Cartella As String) As XDocument
         Dim Richiesta As String = Path.Combine(Cartella, "soffice.args")
-        Attendi(Function() File.Exists(Richiesta))
+        ' The script creates the file before it writes the line, so the test waits for the line's end.
+        Attendi(Function() File.Exists(Richiesta) AndAlso File.ReadAllText(Richiesta).EndsWith(vbLf))
         Dim Argomenti As String = File.ReadAllText(Richiesta).Trim()
         Assert.StartsWith("--writer ", Argomenti)
         Return XDocument.Load(Argomenti.Substring("--writer ".Length))

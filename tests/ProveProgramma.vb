@@ -83,7 +83,7 @@ Public Class ProveProgramma
             Cartella = Finto("espeak-ng", True)
             Esegui(Sub() Controllo(Of Button)(Esercizio, "ButtonParla").PerformClick())
             Dim Argomenti As String = Path.Combine(Cartella, "espeak-ng.args")
-            Attendi(Function() File.Exists(Argomenti))
+            Attendi(Function() File.Exists(Argomenti) AndAlso File.ReadAllText(Argomenti).EndsWith(vbLf))
             Assert.Equal("-v it+f3 -s 250 -a 100", File.ReadAllText(Argomenti).Trim())
         Finally
             Finto(Nothing)
