@@ -86,7 +86,7 @@ Public Class FormEs01
         ' Next(20) yields 0 to 19, one value for each Case below, so every case is equally likely.
         ' A case that adds 1 draws its base number with Next(20), giving 0 to 19. A case that
         ' subtracts 1 draws it with Next(1, 21), giving 1 to 20. Both numbers therefore stay
-        ' within 0 to 20, the range that the Flash drop handler, DimOggetti and the two-character
+        ' within 0 to 20, the range that the Flash drop handler, PosizioniX and the two-character
         ' text boxes accept.
         Caso = MioRandom.Next(20)
         Select Case Caso
@@ -467,32 +467,32 @@ Public Class FormEs01
         ' There are 21 slots, for numbers 0 to 20. They must cover every value CreaProblema can
         ' produce and every argument the drop handler accepts. The values step by 127 from 35, so
         ' number n maps to 35 + 127 * n; for example, 3 gives 416.
-        Dim DimOggetti(20) As Integer
-        DimOggetti(0) = 35
-        DimOggetti(1) = 162
-        DimOggetti(2) = 289
-        DimOggetti(3) = 416
-        DimOggetti(4) = 543
-        DimOggetti(5) = 670
-        DimOggetti(6) = 797
-        DimOggetti(7) = 924
-        DimOggetti(8) = 1051
-        DimOggetti(9) = 1178
-        DimOggetti(10) = 1305
-        DimOggetti(11) = 1432
-        DimOggetti(12) = 1559
-        DimOggetti(13) = 1686
-        DimOggetti(14) = 1813
-        DimOggetti(15) = 1940
-        DimOggetti(16) = 2067
-        DimOggetti(17) = 2194
-        DimOggetti(18) = 2321
-        DimOggetti(19) = 2448
-        DimOggetti(20) = 2575
+        Dim PosizioniX(20) As Integer
+        PosizioniX(0) = 35
+        PosizioniX(1) = 162
+        PosizioniX(2) = 289
+        PosizioniX(3) = 416
+        PosizioniX(4) = 543
+        PosizioniX(5) = 670
+        PosizioniX(6) = 797
+        PosizioniX(7) = 924
+        PosizioniX(8) = 1051
+        PosizioniX(9) = 1178
+        PosizioniX(10) = 1305
+        PosizioniX(11) = 1432
+        PosizioniX(12) = 1559
+        PosizioniX(13) = 1686
+        PosizioniX(14) = 1813
+        PosizioniX(15) = 1940
+        PosizioniX(16) = 2067
+        PosizioniX(17) = 2194
+        PosizioniX(18) = 2321
+        PosizioniX(19) = 2448
+        PosizioniX(20) = 2575
 
         ' Property 0 of TSetProperty is the clip's x and property 1 is its y. A correct drop snaps
         ' the character to the x of its number, at a fixed y.
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, DimOggetti(NumeroControllo))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
         AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)
         AxShockwaveFlash1.TGotoFrame(Oggetto, 2)
         AxShockwaveFlash1.TPlay(Oggetto)

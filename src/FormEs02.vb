@@ -487,36 +487,36 @@ Public Class FormEs02
     ''' Moves the rabbit onto the slot for NumeroControllo and plays its landing animation.
     ''' </summary>
     Private Sub SistemaOggetto(ByVal NumeroControllo As Integer, ByVal Oggetto As String)
-        Dim Arraio(20) As Integer
+        Dim PosizioniX(20) As Integer
 
 
         ' Each slot is 35 + 127 * n, so number 4 sits at 35 + 508 = 543 and number 20 at 2575. The
         ' table covers exactly 0 to 20, which is the range CreaProblema produces and the FSCommand
         ' handler accepts.
-        Arraio(0) = 35
-        Arraio(1) = 162
-        Arraio(2) = 289
-        Arraio(3) = 416
-        Arraio(4) = 543
-        Arraio(5) = 670
-        Arraio(6) = 797
-        Arraio(7) = 924
-        Arraio(8) = 1051
-        Arraio(9) = 1178
-        Arraio(10) = 1305
-        Arraio(11) = 1432
-        Arraio(12) = 1559
-        Arraio(13) = 1686
-        Arraio(14) = 1813
-        Arraio(15) = 1940
-        Arraio(16) = 2067
-        Arraio(17) = 2194
-        Arraio(18) = 2321
-        Arraio(19) = 2448
-        Arraio(20) = 2575
+        PosizioniX(0) = 35
+        PosizioniX(1) = 162
+        PosizioniX(2) = 289
+        PosizioniX(3) = 416
+        PosizioniX(4) = 543
+        PosizioniX(5) = 670
+        PosizioniX(6) = 797
+        PosizioniX(7) = 924
+        PosizioniX(8) = 1051
+        PosizioniX(9) = 1178
+        PosizioniX(10) = 1305
+        PosizioniX(11) = 1432
+        PosizioniX(12) = 1559
+        PosizioniX(13) = 1686
+        PosizioniX(14) = 1813
+        PosizioniX(15) = 1940
+        PosizioniX(16) = 2067
+        PosizioniX(17) = 2194
+        PosizioniX(18) = 2321
+        PosizioniX(19) = 2448
+        PosizioniX(20) = 2575
 
-        ' NumeroControllo must be in 0 to 20, the bounds of Arraio.
-        Me.AxShockwaveFlash1.TSetProperty(Oggetto, 0, Arraio(NumeroControllo))
+        ' NumeroControllo must be in 0 to 20, the bounds of PosizioniX.
+        Me.AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
         ' 785 is the y of the number line where a placed rabbit rests.
         Me.AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)
         ' Frame 0 is the resting frame set in GeneraEsercizio; frame 2 is where the played

@@ -646,35 +646,35 @@ Public Class FormEs03
 
     ''' <summary>
     ''' Snaps a correctly dropped rabbit onto its number. NumeroControllo must be in 0..20, because
-    ''' it indexes MiaArray directly.
+    ''' it indexes PosizioniX directly.
     ''' </summary>
     Private Sub SistemaOggetto(NumeroControllo As Integer, Oggetto As String)
-        Dim MiaArray(20) As Integer
+        Dim PosizioniX(20) As Integer
         ' Evenly spaced x positions: entry n = 35 + 127·n. For example, n = 10 gives 1305 and n =
         ' 20 gives 2575.
-        MiaArray(0) = 35
-        MiaArray(1) = 162
-        MiaArray(2) = 289
-        MiaArray(3) = 416
-        MiaArray(4) = 543
-        MiaArray(5) = 670
-        MiaArray(6) = 797
-        MiaArray(7) = 924
-        MiaArray(8) = 1051
-        MiaArray(9) = 1178
-        MiaArray(10) = 1305
-        MiaArray(11) = 1432
-        MiaArray(12) = 1559
-        MiaArray(13) = 1686
-        MiaArray(14) = 1813
-        MiaArray(15) = 1940
-        MiaArray(16) = 2067
-        MiaArray(17) = 2194
-        MiaArray(18) = 2321
-        MiaArray(19) = 2448
-        MiaArray(20) = 2575
+        PosizioniX(0) = 35
+        PosizioniX(1) = 162
+        PosizioniX(2) = 289
+        PosizioniX(3) = 416
+        PosizioniX(4) = 543
+        PosizioniX(5) = 670
+        PosizioniX(6) = 797
+        PosizioniX(7) = 924
+        PosizioniX(8) = 1051
+        PosizioniX(9) = 1178
+        PosizioniX(10) = 1305
+        PosizioniX(11) = 1432
+        PosizioniX(12) = 1559
+        PosizioniX(13) = 1686
+        PosizioniX(14) = 1813
+        PosizioniX(15) = 1940
+        PosizioniX(16) = 2067
+        PosizioniX(17) = 2194
+        PosizioniX(18) = 2321
+        PosizioniX(19) = 2448
+        PosizioniX(20) = 2575
 
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, MiaArray(NumeroControllo))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
         ' Every rabbit that is placed correctly is put at the same y, 785, then moved to frame 2
         ' and played.
         AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)

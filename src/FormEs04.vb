@@ -561,7 +561,6 @@ Public Class FormEs04
     ''' </summary>
     Private Sub SistemaOggetto(NumeroControllo As Integer, Oggetto As String)
 
-        Dim x As Integer
         Dim PosizioniX(0 To 20) As Integer
 
         ' The positions are evenly spaced, 127 apart from 35, so x = 35 + 127 * n. For example,
@@ -588,11 +587,9 @@ Public Class FormEs04
         PosizioniX(19) = 2448
         PosizioniX(20) = 2575
 
-        x = PosizioniX(NumeroControllo)
-
         ' Property 0 is _x and property 1 is _y. The y of 785 is the same for every number, so
         ' only x depends on the answer.
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, x)
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
         AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)
         AxShockwaveFlash1.TGotoFrame(Oggetto, 2)
         AxShockwaveFlash1.TPlay(Oggetto)

@@ -172,7 +172,7 @@ Public Class FormEs05
 
     Private Sub GO_B()
         ' MioNum is 0 to 17, so the largest position, MioNum + 3, is at most 20. That is the last
-        ' index of Capolinea in SistemaOggetto and the last number FSCommand accepts, so widening
+        ' index of PosizioniX in SistemaOggetto and the last number FSCommand accepts, so widening
         ' this range means widening both. In GO_B with MioNum 5, Gino is 5, Osvaldo 6, NumeroNo 7
         ' and Betta 8. The clue puts Osvaldo between 5 and 8 but not on 7, so only 6 fits.
         Dim MioNum As Integer = MioRandom.Next(18)
@@ -1095,40 +1095,40 @@ Public Class FormEs05
     ''' <summary>
     ''' Places a rabbit that was dropped on its correct number. It neither counts a correct answer
     ''' nor advances the exercise; that happens only through PulsanteConferma. NumeroControllo must
-    ''' be 0 to 20, the bounds of Capolinea.
+    ''' be 0 to 20, the bounds of PosizioniX.
     ''' </summary>
     Private Sub SistemaOggetto(ByVal NumeroControllo As Integer, ByVal Oggetto As String)
 
-        Dim Capolinea(0 To 20) As Integer
+        Dim PosizioniX(0 To 20) As Integer
 
         ' Slot n sits at 35 + 127 * n on the movie's horizontal axis, so slot 6 is 35 + 762 = 797.
         ' The entries must stay evenly spaced and cover 0 to 20, the range the clue numbers and
         ' the FSCommand cases allow.
-        Capolinea(0) = 35
-        Capolinea(1) = 162
-        Capolinea(2) = 289
-        Capolinea(3) = 416
-        Capolinea(4) = 543
-        Capolinea(5) = 670
-        Capolinea(6) = 797
-        Capolinea(7) = 924
-        Capolinea(8) = 1051
-        Capolinea(9) = 1178
-        Capolinea(10) = 1305
-        Capolinea(11) = 1432
-        Capolinea(12) = 1559
-        Capolinea(13) = 1686
-        Capolinea(14) = 1813
-        Capolinea(15) = 1940
-        Capolinea(16) = 2067
-        Capolinea(17) = 2194
-        Capolinea(18) = 2321
-        Capolinea(19) = 2448
-        Capolinea(20) = 2575
+        PosizioniX(0) = 35
+        PosizioniX(1) = 162
+        PosizioniX(2) = 289
+        PosizioniX(3) = 416
+        PosizioniX(4) = 543
+        PosizioniX(5) = 670
+        PosizioniX(6) = 797
+        PosizioniX(7) = 924
+        PosizioniX(8) = 1051
+        PosizioniX(9) = 1178
+        PosizioniX(10) = 1305
+        PosizioniX(11) = 1432
+        PosizioniX(12) = 1559
+        PosizioniX(13) = 1686
+        PosizioniX(14) = 1813
+        PosizioniX(15) = 1940
+        PosizioniX(16) = 2067
+        PosizioniX(17) = 2194
+        PosizioniX(18) = 2321
+        PosizioniX(19) = 2448
+        PosizioniX(20) = 2575
 
         'Mette in perfetto ordine l'oggetto
         'mette l'oggetto fermo
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, Capolinea(NumeroControllo))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
         ' A correct drop snaps the clip to the exact slot on row 785 rather than leaving it where
         ' it was released.
         AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)

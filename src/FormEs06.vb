@@ -439,32 +439,32 @@ Public Class FormEs06
         ' Mark n lies at x = 35 + 127·n, so 7 maps to 35 + 889 = 924 and 20 maps to 2575. The 21
         ' entries match the drop arguments "0" to "20" accepted in FSCommand, so the index stays
         ' in range.
-        Dim cord(20) As Integer
-        cord(0) = 35
-        cord(1) = 162
-        cord(2) = 289
-        cord(3) = 416
-        cord(4) = 543
-        cord(5) = 670
-        cord(6) = 797
-        cord(7) = 924
-        cord(8) = 1051
-        cord(9) = 1178
-        cord(10) = 1305
-        cord(11) = 1432
-        cord(12) = 1559
-        cord(13) = 1686
-        cord(14) = 1813
-        cord(15) = 1940
-        cord(16) = 2067
-        cord(17) = 2194
-        cord(18) = 2321
-        cord(19) = 2448
-        cord(20) = 2575
+        Dim PosizioniX(20) As Integer
+        PosizioniX(0) = 35
+        PosizioniX(1) = 162
+        PosizioniX(2) = 289
+        PosizioniX(3) = 416
+        PosizioniX(4) = 543
+        PosizioniX(5) = 670
+        PosizioniX(6) = 797
+        PosizioniX(7) = 924
+        PosizioniX(8) = 1051
+        PosizioniX(9) = 1178
+        PosizioniX(10) = 1305
+        PosizioniX(11) = 1432
+        PosizioniX(12) = 1559
+        PosizioniX(13) = 1686
+        PosizioniX(14) = 1813
+        PosizioniX(15) = 1940
+        PosizioniX(16) = 2067
+        PosizioniX(17) = 2194
+        PosizioniX(18) = 2321
+        PosizioniX(19) = 2448
+        PosizioniX(20) = 2575
 
         ' Property 0 is the clip's x and property 1 its y. This moves the rabbit onto the chosen
         ' mark at height 785, then plays from frame 2.
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, CStr(cord(NumeroControllo)))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, CStr(PosizioniX(NumeroControllo)))
         AxShockwaveFlash1.TSetProperty(Oggetto, 1, CStr(785))
         AxShockwaveFlash1.TGotoFrame(Oggetto, 2)
         AxShockwaveFlash1.TPlay(Oggetto)
