@@ -340,11 +340,11 @@ Public Class FormEs01
             LibBririvex.clsOO_Testo.ScriviTesto(StringaRisultati, 0)
 
 
-            For Gitano As Integer = 0 To QuantiEserciziCompletati - 1
+            For Riga As Integer = 0 To QuantiEserciziCompletati - 1
                 If My.Settings.MinuscoloMaiuscoloCorsivo = 1 Then
                     ' The stored text is overwritten in place. ToUpper gives the same result when
                     ' applied again, so repeated exports stay consistent.
-                    ArchivioPerStampa(Gitano, 0) = ArchivioPerStampa(Gitano, 0).ToUpper
+                    ArchivioPerStampa(Riga, 0) = ArchivioPerStampa(Riga, 0).ToUpper
                 End If
 
                 LibBririvex.clsOO_Testo.Crea_OggCursoreTesto()
@@ -352,7 +352,7 @@ Public Class FormEs01
                 ' An empty line separates each exercise from the one before it.
                 LibBririvex.clsOO_Testo.ScriviTesto("", 0)
                 'stampo le schede dell'esercizio
-                LibBririvex.clsOO_Testo.ScriviTesto(ArchivioPerStampa(Gitano, 0), 0)
+                LibBririvex.clsOO_Testo.ScriviTesto(ArchivioPerStampa(Riga, 0), 0)
 
                 ' The table has 5 rows and 2 columns, addressed below as (row, column) starting
                 ' from 1. Column 1 holds the labels and column 2 holds archive columns 1 to 5, in
@@ -365,11 +365,11 @@ Public Class FormEs01
                 LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(4, 1, "Errori num. Gino", 12)
                 LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(5, 1, "Tempo", 12)
 
-                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(1, 2, ArchivioPerStampa(Gitano, 1), 12)
-                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(2, 2, ArchivioPerStampa(Gitano, 2), 12)
-                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(3, 2, ArchivioPerStampa(Gitano, 3), 12)
-                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(4, 2, ArchivioPerStampa(Gitano, 4), 12)
-                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(5, 2, ArchivioPerStampa(Gitano, 5), 12)
+                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(1, 2, ArchivioPerStampa(Riga, 1), 12)
+                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(2, 2, ArchivioPerStampa(Riga, 2), 12)
+                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(3, 2, ArchivioPerStampa(Riga, 3), 12)
+                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(4, 2, ArchivioPerStampa(Riga, 4), 12)
+                LibBririvex.clsOO_Testo.InserisciTestoCentratoCella(5, 2, ArchivioPerStampa(Riga, 5), 12)
             Next
 
         Catch ex As Exception

@@ -548,7 +548,7 @@ Public Class FormEs02
     ''' Checks both typed numbers against the task.
     ''' </summary>
     Private Sub PulsanteConferma_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PulsanteConferma.Click
-        Dim rta As Boolean = True
+        Dim Esatto As Boolean = True
 
         ' The blank checks must run before the CInt calls below. Only one box is prompted at a
         ' time, Gino first, and a blank box counts as no error.
@@ -572,16 +572,16 @@ Public Class FormEs02
         If CInt(TextBoxGino.Text) <> NumeroGino Then
             TextBoxGino.BackColor = Color.Orange
             ArchivioPerStampa(QuantiEserciziCompletati, 4) &= "X"
-            rta = False
+            Esatto = False
         End If
 
         If CInt(TextBoxBetta.Text) <> NumeroBetta Then
             TextBoxBetta.BackColor = Color.Orange
             ArchivioPerStampa(QuantiEserciziCompletati, 3) &= "X"
-            rta = False
+            Esatto = False
         End If
 
-        If rta = True Then
+        If Esatto = True Then
             'Blocco il timer
             Timer1.Stop()
 
