@@ -680,7 +680,7 @@ Public Class FormEs04
         Tempo += 1
     End Sub
 
-    Private Sub FormEs01_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub FormEs04_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         ' The movie is loaded on Shown. The first exercise is started by TimerAvvio 500 ms later,
         ' and not here.

@@ -1248,7 +1248,7 @@ Public Class FormEs05
 #End Region
 
 #Region "Avvio"
-    Private Sub FormEs01_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FormEs05_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         'FT-flash-xml
         AxShockwaveFlash1.Movie = My.Application.Info.DirectoryPath & "\swf\" & "linea2" & ".swf"
         ' GeneraEsercizio moves clips inside the movie, so the first problem is created from

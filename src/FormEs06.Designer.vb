@@ -282,7 +282,7 @@ Partial Class FormEs06
         Me.Controls.Add(Me.MainMenu1)
         Me.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Name = "FormEs02"
+        Me.Name = "FormEs06"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         CType(Me.WinFormResizer1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.MainMenu1.ResumeLayout(False)

@@ -539,7 +539,7 @@ Public Class FormEs06
     ''' The movie is loaded from the swf folder next to the executable. The first exercise waits for
     ''' TimerAvvio.
     ''' </summary>
-    Private Sub FormEs02_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub FormEs06_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         AxShockwaveFlash1.Movie = My.Application.Info.DirectoryPath & "\swf\linea1.swf"
         TimerAvvio.Start()
     End Sub
