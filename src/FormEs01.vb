@@ -259,7 +259,7 @@ Public Class FormEs01
         Call ModuloBase.SuonoSi()
 
         ' Aggiunta l'esercizio all'archivio dei fogli salvati
-        ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text + Chr(13)
+        ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text + vbCr
 
         'impostazione dati per la stampa
 

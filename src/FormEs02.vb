@@ -275,7 +275,7 @@ Public Class FormEs02
                                                         "Betta:   " & Me.TextBoxBetta.Text & _
                                                         "          Gino: " & Me.TextBoxGino.Text
         ' Tempo counts seconds, so 75 is written as 1, a double quote, then 15 and a single quote.
-        ArchivioPerStampa(QuantiEserciziCompletati, 5) = (Tempo \ 60).ToString & Chr(34) & (Tempo Mod 60).ToString & "'"
+        ArchivioPerStampa(QuantiEserciziCompletati, 5) = (Tempo \ 60).ToString & """" & (Tempo Mod 60).ToString & "'"
 
         'Incremento di 1 gli esercizi completati
         QuantiEserciziCompletati = QuantiEserciziCompletati + 1

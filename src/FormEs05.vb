@@ -754,13 +754,13 @@ Public Class FormEs05
         SuonoSi()
 
         ' TESTO-CONSEGNA-STAMPA
-        ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text & Chr(13)
+        ArchivioPerStampa(QuantiEserciziCompletati, 0) = LabelConsegna.Text & vbCr
         ' Column 0 holds the clue, a carriage return and the three typed numbers. Column 4 holds
         ' the time as minutes, a double quote, seconds and an apostrophe, so Tempo 125 is stored
         ' as 2"5'.
         ArchivioPerStampa(QuantiEserciziCompletati, 0) &= "Betta:   " & TextBoxBetta.Text & "          Gino: " + TextBoxGino.Text + "          Osvaldo: " + TextBoxOsvaldo.Text
         'TEMPO DI RISOLUZIONE
-        ArchivioPerStampa(QuantiEserciziCompletati, 4) = (Tempo \ 60).ToString & CType(Chr(&H22), String) & (Tempo Mod 60).ToString & "'"
+        ArchivioPerStampa(QuantiEserciziCompletati, 4) = (Tempo \ 60).ToString & """" & (Tempo Mod 60).ToString & "'"
 
         ' The index advances only after the row is written. Everything FSCommand and Conferma
         ' marked while this exercise was open is already in the same row.

@@ -59,10 +59,10 @@ Public Class FormEs06
         CtrlEsattiErratiVerticale1.NessunaFaccia()
         ' Start positions are Betta at x 30 and Gino at x 200, both at y 25. The wrong-drop and
         ' "niente" branches reset to the same values, so change them together.
-        AxShockwaveFlash1.TSetProperty("betta", 0, CStr(30))
-        AxShockwaveFlash1.TSetProperty("betta", 1, CStr(25))
-        AxShockwaveFlash1.TSetProperty("gino", 0, CStr(200))
-        AxShockwaveFlash1.TSetProperty("gino", 1, CStr(25))
+        AxShockwaveFlash1.TSetProperty("betta", 0, 30)
+        AxShockwaveFlash1.TSetProperty("betta", 1, 25)
+        AxShockwaveFlash1.TSetProperty("gino", 0, 200)
+        AxShockwaveFlash1.TSetProperty("gino", 1, 25)
         ' Shows frame 0 again, undoing the frame 2 animation from SistemaOggetto.
         AxShockwaveFlash1.TGotoFrame("betta", 0)
         AxShockwaveFlash1.TGotoFrame("gino", 0)
@@ -278,7 +278,7 @@ Public Class FormEs06
         ArchivioPerStampa(QuantiEserciziCompletati, 0) &= "Betta:   " & TextBoxBetta.Text & "          Gino: " & TextBoxGino.Text
         ' Tempo is in seconds, written as minutes, a double quote, seconds, then an apostrophe.
         ' For example, 135 becomes 2"15'.
-        ArchivioPerStampa(QuantiEserciziCompletati, 5) = (Tempo \ 60).ToString & Chr(34) & (Tempo Mod 60).ToString & "'"
+        ArchivioPerStampa(QuantiEserciziCompletati, 5) = (Tempo \ 60).ToString & """" & (Tempo Mod 60).ToString & "'"
         ' The row index advances only on a correct answer. Drops and wrong answers before that all
         ' accumulate in the same row.
         QuantiEserciziCompletati += 1
@@ -390,8 +390,8 @@ Public Class FormEs06
                     ' The rabbit was dropped off the numbers. It returns to its start position,
                     ' and nothing is counted.
                     Case "niente"
-                        AxShockwaveFlash1.TSetProperty(StrBetta, 0, CStr(30))
-                        AxShockwaveFlash1.TSetProperty(StrBetta, 1, CStr(25))
+                        AxShockwaveFlash1.TSetProperty(StrBetta, 0, 30)
+                        AxShockwaveFlash1.TSetProperty(StrBetta, 1, 25)
                     ' Only these exact strings reach CInt, so any other argument is ignored
                     ' without an error.
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14",
@@ -400,8 +400,8 @@ Public Class FormEs06
                             SistemaOggetto(ControlloBetta, StrBetta)
                         Else
                             If PulsanteConferma.Enabled Then RispostaErrata()
-                            AxShockwaveFlash1.TSetProperty(StrBetta, 0, CStr(30))
-                            AxShockwaveFlash1.TSetProperty(StrBetta, 1, CStr(25))
+                            AxShockwaveFlash1.TSetProperty(StrBetta, 0, 30)
+                            AxShockwaveFlash1.TSetProperty(StrBetta, 1, 25)
                             ' A wrong drop counts as an error on the counter and sends the rabbit
                             ' back to its start. A right drop only snaps it into place; the
                             ' exercise is scored only through PulsanteConferma.
@@ -415,16 +415,16 @@ Public Class FormEs06
                 ControlloGino = NumeroGino
                 Select Case e.args
                     Case "niente"
-                        AxShockwaveFlash1.TSetProperty(StrGino, 0, CStr(200))
-                        AxShockwaveFlash1.TSetProperty(StrGino, 1, CStr(25))
+                        AxShockwaveFlash1.TSetProperty(StrGino, 0, 200)
+                        AxShockwaveFlash1.TSetProperty(StrGino, 1, 25)
                     Case "0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14",
                          "15", "16", "17", "18", "19", "20"
                         If ControlloGino = CInt(e.args) Then
                             SistemaOggetto(ControlloGino, StrGino)
                         Else
                             If PulsanteConferma.Enabled Then RispostaErrata()
-                            AxShockwaveFlash1.TSetProperty(StrGino, 0, CStr(200))
-                            AxShockwaveFlash1.TSetProperty(StrGino, 1, CStr(25))
+                            AxShockwaveFlash1.TSetProperty(StrGino, 0, 200)
+                            AxShockwaveFlash1.TSetProperty(StrGino, 1, 25)
                             If PulsanteConferma.Enabled Then ArchivioPerStampa(QuantiEserciziCompletati, 2) &= "X"
 
                         End If
@@ -464,8 +464,8 @@ Public Class FormEs06
 
         ' Property 0 is the clip's x and property 1 its y. This moves the rabbit onto the chosen
         ' mark at height 785, then plays from frame 2.
-        AxShockwaveFlash1.TSetProperty(Oggetto, 0, CStr(PosizioniX(NumeroControllo)))
-        AxShockwaveFlash1.TSetProperty(Oggetto, 1, CStr(785))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 0, PosizioniX(NumeroControllo))
+        AxShockwaveFlash1.TSetProperty(Oggetto, 1, 785)
         AxShockwaveFlash1.TGotoFrame(Oggetto, 2)
         AxShockwaveFlash1.TPlay(Oggetto)
         SuonoBlip()
